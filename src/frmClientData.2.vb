@@ -103,7 +103,7 @@ Partial Public Class frmClientData
 
         'Write data to spreadsheet
         Excel_Sheet.Cells(14, 1).Value = "Excel Version: "
-        Excel_Sheet.Cells(14, 2).Value = j_IsExcelx64()
+        Excel_Sheet.Cells(14, 2).Value = IsExcelx64()
 
         Excel_Sheet.Cells(15, 1).Value = ExcelVersionName()
         Excel_Sheet.Cells(15, 2).Value = ExcelVersion()

@@ -125,7 +125,7 @@ Partial Public Class frmClientData
 
         'Loads up Excel versions
         xlSheetData.Cells(14, 1).Value = "Excel Version: "
-        xlSheetData.Cells(14, 2).Value = j_IsExcelx64
+        xlSheetData.Cells(14, 2).Value = IsExcelx64
         xlSheetData.Cells(15, 1).Value = ExcelVersionName()
         xlSheetData.Cells(15, 2).Value = ExcelVersion()
 

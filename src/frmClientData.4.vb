@@ -7,6 +7,12 @@ Partial Public Class frmClientData
     Inherits System.Windows.Forms.Form
 
     Private Const MAX_PATH As Integer = 255
+    Private Declare Function GetUserName Lib "advapi32.dll" _
+   Alias "GetUserNameA" (ByVal lpBuffer As String, ByRef nSize _
+  As Integer) As Integer
+    Private Declare Function GetLongPathName Lib "kernel32" _
+   Alias "GetLongPathNameA" (ByVal lpszShortPath As String, ByVal _
+  lpszLongPath As String, ByVal cchBuffer As Integer) As Integer
 
     Public sCancelMode As Integer
 

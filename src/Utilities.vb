@@ -1,0 +1,58 @@
+Module Utilities
+
+    ' USER32 functions used to give the Windows shell back after cmdLockWorkstation.
+    Private Declare Function FindWindow Lib "USER32" _
+   Alias "FindWindowA" (ByVal lpClassName As String, ByVal _
+  lpWindowName As String) As Long
+    Private Declare Function FindWindowEx Lib "USER32" _
+   Alias "FindWindowExA" (ByVal hWndParent As Long, ByVal hWndChildAfter _
+  As Long, ByVal lpszClass As String, ByVal lpszWindow As String) As Long
+    Private Declare Function ShowWindow Lib "USER32" _
+   (ByVal hWnd As Long, ByVal nCmdShow As Long) As Long
+
+    Private Const SW_SHOW As Long = 5
+
+    ''' <summary>
+    ''' Makes a text fit a Windows file name. Invalid characters are changed to ~
+    ''' </summary>
+    Public Function iReplace(ByVal sText As String) As String
+        For Each sInvalid As String In New String() {"\", "/", ":", "*", "?", """", "<", ">", "|"}
+            sText = Replace(sText, sInvalid, "~")
+        Next
+        iReplace = sText
+    End Function
+
+    ''' <summary>
+    ''' The value of WmiProperty on the first instance WMI returns for WmiClass, "" where there is none.
+    ''' </summary>
+    Public Function GetWmiDeviceSingleValue(ByVal WmiClass As String, ByVal WmiProperty As String) As String
+        Dim objWMIService As Object
+        Dim colItems As Object
+
+        GetWmiDeviceSingleValue = ""
+        objWMIService = CreateObject("WbemScripting.SWbemLocator").ConnectServer(".", "root\cimv2")
+        colItems = objWMIService.ExecQuery("SELECT " & WmiProperty & " FROM " & WmiClass)
+        For Each objItem As Object In colItems
+            ' A property WMI leaves empty comes back as Nothing, which & turns into "".
+            GetWmiDeviceSingleValue = objItem.Properties_(WmiProperty).Value & ""
+            Exit For
+        Next
+    End Function
+
+    ''' <summary>
+    ''' Shows the Start button again, the "Button" child of the taskbar window.
+    ''' </summary>
+    Public Sub ShowStart()
+        Dim hStart As Long
+        hStart = FindWindowEx(FindWindow("Shell_TrayWnd", vbNullString), 0, "Button", vbNullString)
+        ShowWindow(hStart, SW_SHOW)
+    End Sub
+
+    ''' <summary>
+    ''' Shows the taskbar window again.
+    ''' </summary>
+    Public Sub UnhideWin()
+        ShowWindow(FindWindow("Shell_TrayWnd", vbNullString), SW_SHOW)
+    End Sub
+
+End Module
