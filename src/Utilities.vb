@@ -1,12 +1,16 @@
+Imports System.Runtime.InteropServices
+
 Module Utilities
 
-    ' USER32 functions used to give the Windows shell back after cmdLockWorkstation.
+    ' USER32 functions used to give the Windows shell back after cmdLockWorkstation. The names are
+    ' passed as LPStr, so that vbNullString reaches USER32 as NULL ("any name").
     Private Declare Function FindWindow Lib "USER32" _
-   Alias "FindWindowA" (ByVal lpClassName As String, ByVal _
-  lpWindowName As String) As Long
+   Alias "FindWindowA" (<MarshalAs(UnmanagedType.LPStr)> ByVal lpClassName As String, _
+  <MarshalAs(UnmanagedType.LPStr)> ByVal lpWindowName As String) As Long
     Private Declare Function FindWindowEx Lib "USER32" _
-   Alias "FindWindowExA" (ByVal hWndParent As Long, ByVal hWndChildAfter _
-  As Long, ByVal lpszClass As String, ByVal lpszWindow As String) As Long
+   Alias "FindWindowExA" (ByVal hWndParent As Long, ByVal hWndChildAfter As Long, _
+  <MarshalAs(UnmanagedType.LPStr)> ByVal lpszClass As String, _
+  <MarshalAs(UnmanagedType.LPStr)> ByVal lpszWindow As String) As Long
     Private Declare Function ShowWindow Lib "USER32" _
    (ByVal hWnd As Long, ByVal nCmdShow As Long) As Long
 

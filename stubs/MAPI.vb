@@ -34,7 +34,10 @@ Namespace SendFileTo
                 message.Subject = strSubject
                 message.Body = strBody
                 For Each sPath As String In m_Attachments
-                    message.Attachments.Add(New Attachment(sPath))
+                    ' Named, as on Windows, by what follows the path's last \ (or /).
+                    Dim attachment As New Attachment(sPath)
+                    attachment.Name = sPath.Substring(sPath.LastIndexOfAny({"\"c, "/"c}) + 1)
+                    message.Attachments.Add(attachment)
                 Next
                 Using client As New SmtpClient()
                     client.DeliveryMethod = SmtpDeliveryMethod.SpecifiedPickupDirectory
