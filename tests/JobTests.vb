@@ -96,10 +96,9 @@ Public Class JobTests
                End Sub
     End Function
 
-    Private Shared Function Cancel(dialog As Form) As Boolean
+    Private Shared Sub Cancel(dialog As Form)
         AllControls(dialog).OfType(Of Button)().Single(Function(b) b.Text.Replace("&", "") = "Cancel").PerformClick()
-        Return True
-    End Function
+    End Sub
 
     ' The workbook the Excel stand-in wrote: each sheet's header line, and its cells as "row,column" -> value.
     Private Shared Function ReadWorkbook(file As String) As Dictionary(Of String, Dictionary(Of String, String))
