@@ -116,7 +116,10 @@ Public Class JobTests
         Return sheets
     End Function
 
-    Private Shared Sub FillIn(form As frmClientData, company As String, software As String)
+    ' My.Forms' main form, shown and filled in as a user would.
+    Private Shared Function ShowFilledIn(company As String, software As String) As frmClientData
+        Dim form = SendToVB.My.MyProject.Forms.frmClientData
+        form.Show()
         form.Text1.Text = company
         form.cboSoftware.Text = software
         form.Text7.Text = "John"
@@ -125,7 +128,8 @@ Public Class JobTests
         form.cboCountry.Text = "United States"
         form.cboStates.Text = "IL"
         form.Text6.Text = "Springfield"
-    End Sub
+        Return form
+    End Function
 
     <Fact>
     Public Sub Start_OpensMyFormsClientDataWithFileMenuAndPicture()
@@ -144,9 +148,7 @@ Public Class JobTests
     <Fact>
     Public Sub SaveAndSend_WritesWorkbookToCustomerDataAndOpensEmailForm()
         OnNewThread(Sub()
-                        Dim form = SendToVB.My.MyProject.Forms.frmClientData
-                        form.Show()
-                        FillIn(form, "Acme/Widgets: ""Intl""", "Payroll")
+                        Dim form = ShowFilledIn("Acme/Widgets: ""Intl""", "Payroll")
                         form.SaveClientDataAndSendToolStripMenuItem.PerformClick()
 
                         ' iReplace turns each character Windows refuses in a file name into ~.
@@ -179,11 +181,9 @@ Public Class JobTests
     <Fact>
     Public Sub SaveAndSend_WithoutSoftwareOrCompany_ShowsWhyAndWritesNothing()
         OnNewThread(Sub()
-                        Dim form = SendToVB.My.MyProject.Forms.frmClientData
-                        form.Show()
-                        FillIn(form, "Acme", "")
+                        Dim form = ShowFilledIn("Acme", "")
                         ClickAnswering(AddressOf form.SaveClientDataAndSendToolStripMenuItem.PerformClick, MessageIs("You must select software first!!!"))
-                        FillIn(form, "", "Payroll")
+                        ShowFilledIn("", "Payroll")
                         ClickAnswering(AddressOf form.SaveClientDataAndSendToolStripMenuItem.PerformClick, MessageIs("You must fill in Company Name first!!!"))
                         Assert.Empty(Directory.GetFileSystemEntries(m_Folder))
                         Assert.Null(SendToVB.My.MyProject.Forms.m_frmSend)
@@ -193,13 +193,11 @@ Public Class JobTests
     <Fact>
     Public Sub EmailForm_SendsLogoAndDataFileToBothOrderAddressesAndEnds()
         OnNewThread(Sub()
-                        Dim form = SendToVB.My.MyProject.Forms.frmClientData
-                        FillIn(form, "Acme", "Payroll")
+                        Dim form = ShowFilledIn("Acme", "Payroll")
                         Dim logo = Path.Combine(m_Folder, "logo.png")
                         File.WriteAllText(logo, "LOGO")
                         form.Text17.Text = "C:\CustomerData\Payroll ~ (Acme) ~ ClientData.xls"
                         File.WriteAllText(form.Text17.Text, "WORKBOOK")
-                        form.Show()
 
                         Dim mail = SendToVB.My.MyProject.Forms.frmSend
                         mail.Show()
@@ -226,9 +224,7 @@ Public Class JobTests
     <Fact>
     Public Sub SaveOnly_WritesWorkbookWhereChosenAndEnds()
         OnNewThread(Sub()
-                        Dim form = SendToVB.My.MyProject.Forms.frmClientData
-                        form.Show()
-                        FillIn(form, "Acme", "Payroll")
+                        Dim form = ShowFilledIn("Acme", "Payroll")
                         ' Only for the United States does the state go before the text beside it.
                         form.cboCountry.Text = "France"
                         form.Text6.Text = "Paris"
@@ -246,9 +242,7 @@ Public Class JobTests
     <Fact>
     Public Sub SaveOnly_Cancelled_SaysSoAndWritesNothing()
         OnNewThread(Sub()
-                        Dim form = SendToVB.My.MyProject.Forms.frmClientData
-                        form.Show()
-                        FillIn(form, "Acme", "Payroll")
+                        Dim form = ShowFilledIn("Acme", "Payroll")
                         Dim place = form.Location
                         ClickAnswering(AddressOf form.SaveDataFileToolStripMenuItem.PerformClick,
                                        AddressOf Cancel, MessageIs("Conversion into Report cancelled!"))
