@@ -39,14 +39,16 @@ Public Class JobTests
                                      End Try
                                  End Sub)
         worker.SetApartmentState(ApartmentState.STA)
+        worker.IsBackground = True
         worker.Start()
-        worker.Join()
+        ' A job that never ends fails its test, and the run goes on without it.
+        Assert.True(worker.Join(TimeSpan.FromMinutes(1)), "The job did not end within a minute.")
         If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
     End Sub
 
     ''' <summary>
-    ''' Runs click, answering the modal windows it opens in turn; a window with no answer left is closed
-    ''' and fails the test.
+    ''' Runs click, answering the modal windows it opens on this thread in turn; a window with no answer
+    ''' left is closed and fails the test.
     ''' </summary>
     Private Shared Sub ClickAnswering(click As Action, ParamArray answers As Action(Of Form)())
         Dim pending As New Queue(Of Action(Of Form))(answers)
@@ -55,7 +57,7 @@ Public Class JobTests
         Using poll As New Windows.Forms.Timer With {.Interval = 100}
             AddHandler poll.Tick, Sub()
                                       Dim modal As Form = Application.OpenForms.Cast(Of Form)().
-                                          FirstOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Not answered.Contains(f))
+                                          FirstOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Not f.InvokeRequired AndAlso Not answered.Contains(f))
                                       If modal Is Nothing Then Return
                                       answered.Add(modal)
                                       If pending.Count = 0 Then
@@ -87,17 +89,39 @@ Public Class JobTests
                End Sub
     End Function
 
+    ' Answers a file dialog once it is ready. Mono's file list draws picture thumbnailLock from a thread that holds a
+    ' lock while it waits for this one, and Save, Open and Cancel take that lock; so the answer lets the dialog
+    ' work until it has filled its list and the lock is free, and holds the lock while it answers.
+    Private Shared Sub WhenReady(dialog As Form, answer As Action)
+        Dim view = AllControls(dialog).Single(Function(c) c.GetType().Name = "MWFFileView")
+        Dim thumbnailLock As Object = Nothing
+        Do Until thumbnailLock IsNot Nothing AndAlso Monitor.TryEnter(thumbnailLock)
+            Application.DoEvents()
+            Thread.Sleep(10)
+            thumbnailLock = PrivateField(PrivateField(view, "thumbCreator"), "lockobject")
+        Loop
+        Try
+            answer()
+        Finally
+            Monitor.Exit(thumbnailLock)
+        End Try
+    End Sub
+
+    Private Shared Function PrivateField(owner As Object, name As String) As Object
+        Return owner?.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(owner)
+    End Function
+
     ' A file dialog's answer: checks the name it offers, then types a path and presses Save or Open.
     Private Shared Function ChooseFile(offered As String, chosen As String) As Action(Of Form)
-        Return Sub(dialog)
-                   Dim nameBox = AllControls(dialog).OfType(Of ComboBox)().Single(Function(c) c.Text = offered)
-                   nameBox.Text = chosen
-                   AllControls(dialog).OfType(Of Button)().Single(Function(b) {"Save", "Open"}.Contains(b.Text.Replace("&", ""))).PerformClick()
-               End Sub
+        Return Sub(dialog) WhenReady(dialog, Sub()
+                                                 Dim nameBox = AllControls(dialog).OfType(Of ComboBox)().Single(Function(c) c.Text = offered)
+                                                 nameBox.Text = chosen
+                                                 AllControls(dialog).OfType(Of Button)().Single(Function(b) {"Save", "Open"}.Contains(b.Text.Replace("&", ""))).PerformClick()
+                                             End Sub)
     End Function
 
     Private Shared Sub Cancel(dialog As Form)
-        AllControls(dialog).OfType(Of Button)().Single(Function(b) b.Text.Replace("&", "") = "Cancel").PerformClick()
+        WhenReady(dialog, AddressOf AllControls(dialog).OfType(Of Button)().Single(Function(b) b.Text.Replace("&", "") = "Cancel").PerformClick)
     End Sub
 
     ' The workbook the Excel stand-in wrote: each sheet's header line, and its cells as "row,column" -> value.
