@@ -89,7 +89,7 @@ Public Class JobTests
                End Sub
     End Function
 
-    ' Answers a file dialog once it is ready. Mono's file list draws picture thumbnailLock from a thread that holds a
+    ' Answers a file dialog once it is ready. Mono's file list draws picture thumbnails from a thread that holds a
     ' lock while it waits for this one, and Save, Open and Cancel take that lock; so the answer lets the dialog
     ' work until it has filled its list and the lock is free, and holds the lock while it answers.
     Private Shared Sub WhenReady(dialog As Form, answer As Action)
