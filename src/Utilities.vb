@@ -6,15 +6,15 @@ Module Utilities
     ' passed as LPStr, so that vbNullString reaches USER32 as NULL ("any name").
     Private Declare Function FindWindow Lib "USER32" _
    Alias "FindWindowA" (<MarshalAs(UnmanagedType.LPStr)> ByVal lpClassName As String, _
-  <MarshalAs(UnmanagedType.LPStr)> ByVal lpWindowName As String) As Long
+  <MarshalAs(UnmanagedType.LPStr)> ByVal lpWindowName As String) As IntPtr
     Private Declare Function FindWindowEx Lib "USER32" _
-   Alias "FindWindowExA" (ByVal hWndParent As Long, ByVal hWndChildAfter As Long, _
+   Alias "FindWindowExA" (ByVal hWndParent As IntPtr, ByVal hWndChildAfter As IntPtr, _
   <MarshalAs(UnmanagedType.LPStr)> ByVal lpszClass As String, _
-  <MarshalAs(UnmanagedType.LPStr)> ByVal lpszWindow As String) As Long
+  <MarshalAs(UnmanagedType.LPStr)> ByVal lpszWindow As String) As IntPtr
     Private Declare Function ShowWindow Lib "USER32" _
-   (ByVal hWnd As Long, ByVal nCmdShow As Long) As Long
+   (ByVal hWnd As IntPtr, ByVal nCmdShow As Integer) As Integer
 
-    Private Const SW_SHOW As Long = 5
+    Private Const SW_SHOW As Integer = 5
 
     ''' <summary>
     ''' Makes a text fit a Windows file name. Invalid characters are changed to ~
@@ -47,8 +47,8 @@ Module Utilities
     ''' Shows the Start button again, the "Button" child of the taskbar window.
     ''' </summary>
     Public Sub ShowStart()
-        Dim hStart As Long
-        hStart = FindWindowEx(FindWindow("Shell_TrayWnd", vbNullString), 0, "Button", vbNullString)
+        Dim hStart As IntPtr
+        hStart = FindWindowEx(FindWindow("Shell_TrayWnd", vbNullString), IntPtr.Zero, "Button", vbNullString)
         ShowWindow(hStart, SW_SHOW)
     End Sub
 

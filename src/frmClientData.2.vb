@@ -1,3 +1,5 @@
+Imports System.Configuration
+
 Partial Public Class frmClientData
     Inherits System.Windows.Forms.Form
 
@@ -51,7 +53,7 @@ Partial Public Class frmClientData
         Excel_Sheet.Range("A:B").EntireColumn.NumberFormat = "@"
         New_Excel_App_Object.ActiveSheet.Name = "Sheet 1"
 
-        ComputerSystemProduct_UUID = GetWmiDeviceSingleValue("Win32_ComputerSystem", "Caption")
+        ComputerSystemProduct_UUID = GetWmiDeviceSingleValue("Win32_ComputerSystem", "Model")
 
         Excel_Sheet.Cells(22, 1).Value = "PC Model"
         Excel_Sheet.Cells(22, 2).Value = ComputerSystemProduct_UUID
@@ -112,7 +114,7 @@ Partial Public Class frmClientData
         Excel_Sheet.Range("A:B").EntireColumn.NumberFormat = "@"
         Excel_Sheet.Range("A:B").EntireRow.Hidden = True
 
-        Excel_Sheet.Protect("<SHEET_PASSWORD>")
+        Excel_Sheet.Protect(ConfigurationManager.AppSettings("SheetPassword"))
 
         ' Hiding the active sheet makes Excel activate the other sheet, which Temp_Ws picks up
         ' below. This is why the workbook needs two sheets, since Excel will not hide its only
@@ -175,11 +177,11 @@ Partial Public Class frmClientData
         Temp_Ws.Range("A:B").EntireColumn.Columns.AutoFit()
         Temp_Ws.Range("A:B").EntireColumn.NumberFormat = "@"
 
-        Temp_Ws.Protect("<SHEET_PASSWORD>")
+        Temp_Ws.Protect(ConfigurationManager.AppSettings("SheetPassword"))
 
         ' The arguments are the password, then structure, then windows. Structure protection stops
         ' the hidden sheet from being unhidden, renamed or deleted.
-        New_Excel_App_Object.Protect("<WORKBOOK_PASSWORD>", True, True)
+        New_Excel_App_Object.Protect(ConfigurationManager.AppSettings("WorkbookPassword"), True, True)
         Excel_App_Object.DisplayAlerts = True
         Excel_App_Object.Visible = True
 

@@ -4,6 +4,7 @@ Imports Microsoft.VisualBasic.ApplicationServices
 Imports System.Data
 Imports System.Data.OleDb
 Imports System.IO
+Imports System.Configuration
 Partial Public Class frmClientData
     Inherits System.Windows.Forms.Form
 
@@ -65,7 +66,7 @@ Partial Public Class frmClientData
         xlBook.ActiveSheet.Name = "Sheet 1"
 
         'Load system information
-        sOS = GetWmiDeviceSingleValue("Win32_ComputerSystem", "Caption")
+        sOS = GetWmiDeviceSingleValue("Win32_ComputerSystem", "Model")
         ' PC Model goes in row 22, apart from the block in rows 1 to 15.
         xlSheetData.Cells(22, 1).Value = "PC Model"
         xlSheetData.Cells(22, 2).Value = sOS
@@ -135,7 +136,7 @@ Partial Public Class frmClientData
         xlSheetData.Range("A:B").EntireColumn.NumberFormat = "@"
         ' Range("A:B").EntireRow spans every row, so this hides all rows on the sheet.
         xlSheetData.Range("A:B").EntireRow.Hidden = True
-        xlSheetData.Protect("pelderix2009")
+        xlSheetData.Protect(ConfigurationManager.AppSettings("SheetPassword"))
         ' A workbook must keep at least one visible sheet, which is why it was created with two.
         ' Hiding the active sheet moves activation to the other one.
         xlSheetData.Visible = False
@@ -195,10 +196,10 @@ Partial Public Class frmClientData
         'This autofit must be done after the data has been entered into the worksheet.. else does not retain 
         xlSheet.Range("A:B").EntireColumn.Columns.AutoFit()
         xlSheet.Range("A:B").EntireColumn.NumberFormat = "@"
-        xlSheet.Protect("pelderix2009")
+        xlSheet.Protect(ConfigurationManager.AppSettings("SheetPassword"))
         ' Protecting the structure stops the hidden sheet from being unhidden or renamed through
         ' the Excel UI.
-        xlBook.Protect("1vial2", True, True)
+        xlBook.Protect(ConfigurationManager.AppSettings("WorkbookPassword"), True, True)
 
         'Complete the writing of data to file and opens the data file
 

@@ -61,9 +61,9 @@ Partial Public Class frmClientData
     Private m_LastWidth As Single
     Private m_LastHeight As Single
     Private Declare Function SystemParametersInfo Lib "USER32" _
-   Alias "SystemParametersInfoA" (ByVal uAction As Long, ByVal _
-  uParam As Long, ByRef lpvParam As Integer, ByVal fuWinIni As _
-  Long) As Long
+   Alias "SystemParametersInfoA" (ByVal uAction As Integer, ByVal _
+  uParam As Integer, ByRef lpvParam As Integer, ByVal fuWinIni As _
+  Integer) As Integer
 
     Private Event DontDoThat As DontDoThatEventHandler
     Private Sub frmClientData_DontDoThat()
@@ -85,7 +85,7 @@ Partial Public Class frmClientData
         Me.Left = 0
         Me.Top = 0
         Dim oldValue As Long
-        ' True is passed as uParam, which converts to -1 in a Long, so the running flag is set.
+        ' True is passed as uParam, which converts to -1 in an Integer, so the running flag is set.
         ' cmdUnlockWorkstation passes 0 to clear it.
         SystemParametersInfo(SPI_SCREENSAVERRUNNING, True, oldValue, 0)
     End Sub

@@ -1,7 +1,7 @@
 ' Stand-in for WMI scripting (WbemScripting.SWbemLocator), which these machines lack and which
 ' Mono's System.Management does not implement: CreateObject("WbemScripting.SWbemLocator") gets
 ' this instead. Only the members SendToVB calls are here. It answers the classes and properties
-' the save handlers ask for from what Linux tells of the machine: its name, /etc/os-release,
+' the save handlers ask for from what Linux tells of the machine: /etc/os-release,
 ' /etc/machine-id, /proc/cpuinfo, the DMI ids and block-device serials in /sys, and the file
 ' system ids in /dev/disk/by-uuid; empty where the machine has none.
 Imports System.IO
@@ -39,9 +39,7 @@ Namespace WbemScripting
         ' The property's value on each instance of the class.
         Private Shared Function Instances(sClass As String, sProperty As String) As IEnumerable(Of String)
             Select Case sClass & "." & sProperty
-                Case "win32_computersystem.caption"
-                    Return {Environment.MachineName}
-                Case "win32_computersystemproduct.name"
+                Case "win32_computersystem.model", "win32_computersystemproduct.name"
                     Return {ReadText("/sys/class/dmi/id/product_name")}
                 Case "win32_computersystemproduct.uuid"
                     Return {ReadText("/sys/class/dmi/id/product_uuid").ToUpperInvariant()}

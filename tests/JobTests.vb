@@ -183,7 +183,8 @@ Public Class JobTests
                         Dim details = book("Sheet 1")
                         Assert.Equal("Sheet: Sheet 1" & vbTab & "Hidden: True" & vbTab & "Protected: True", details("header"))
                         Assert.Equal("tester", details("1,2"))
-                        Assert.Equal(Environment.MachineName, details("22,2"))
+                        ' The PC model is the product name that row 3 holds too, not the machine's name.
+                        Assert.Equal(details("3,2"), details("22,2"))
                         Assert.Contains(details("9,2"), File.ReadAllText("/etc/os-release"))
                         Assert.Equal("64-bit Excel", details("14,2"))
                         Assert.Equal("Excel 2016", details("15,1"))
