@@ -175,7 +175,7 @@ Partial Public Class frmClientData
         Me.Cursor = Cursors.Default
     End Sub
 
-    Private Sub ExitToolStripMenuItem_Click_1(sender As Object, e As EventArgs) Handles ExitToolStripMenuItem.Click
+    Private Sub ExitToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ExitToolStripMenuItem.Click
         ' exit the application
         Call UnhideWin()
         Call ShowStart()

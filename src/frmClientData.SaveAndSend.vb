@@ -35,8 +35,8 @@ Partial Public Class frmClientData
         End With
 
         'Add New WorkBooks
-        Dim New_Excel_App_Object As Object
-        New_Excel_App_Object = Excel_App_Object.Workbooks.Add
+        Dim New_Excel_Workbook As Object
+        New_Excel_Workbook = Excel_App_Object.Workbooks.Add
 
         With Excel_App_Object
             .SheetsInNewWorkbook = lng_Original_SheetsInNewWorkbook     'Restore to original number
@@ -44,14 +44,14 @@ Partial Public Class frmClientData
 
         'creates with active sheet
         Dim Excel_Sheet As Object
-        Excel_Sheet = New_Excel_App_Object.ActiveSheet
+        Excel_Sheet = New_Excel_Workbook.ActiveSheet
         Excel_Sheet.Select() 'Select worksheet
         'Name worksheet
         Excel_Sheet.Name = "Data"
         ' Text format is set before any value is written, so long serial numbers and IDs stay as
         ' text instead of becoming numbers or scientific notation.
         Excel_Sheet.Range("A:B").EntireColumn.NumberFormat = "@"
-        New_Excel_App_Object.ActiveSheet.Name = "Sheet 1"
+        New_Excel_Workbook.ActiveSheet.Name = "Sheet 1"
 
         ComputerSystemProduct_UUID = GetWmiDeviceSingleValue("Win32_ComputerSystem", "Model")
 
@@ -125,9 +125,9 @@ Partial Public Class frmClientData
 
         ' This renames the second sheet, now active. The first sheet was renamed "Sheet 1" earlier
         ' so that this name is free, since Excel rejects duplicate sheet names.
-        New_Excel_App_Object.ActiveSheet.Name = "Data"
+        New_Excel_Workbook.ActiveSheet.Name = "Data"
         Dim Temp_Ws As Object
-        Temp_Ws = New_Excel_App_Object.ActiveSheet
+        Temp_Ws = New_Excel_Workbook.ActiveSheet
 
         Temp_Ws.Cells(1, 1).Value = Label1.Text
         Temp_Ws.Cells(1, 2).Value = Text1.Text
@@ -181,7 +181,7 @@ Partial Public Class frmClientData
 
         ' The arguments are the password, then structure, then windows. Structure protection stops
         ' the hidden sheet from being unhidden, renamed or deleted.
-        New_Excel_App_Object.Protect(ConfigurationManager.AppSettings("WorkbookPassword"), True, True)
+        New_Excel_Workbook.Protect(ConfigurationManager.AppSettings("WorkbookPassword"), True, True)
         Excel_App_Object.DisplayAlerts = True
         Excel_App_Object.Visible = True
 
@@ -230,7 +230,7 @@ Partial Public Class frmClientData
 
         ' With alerts off, SaveAs overwrites an existing file of the same name without asking.
         Excel_App_Object.DisplayAlerts = False
-        New_Excel_App_Object.SaveAs(strData_FileName_with_path, FileFormat:=lng_FileFormat)
+        New_Excel_Workbook.SaveAs(strData_FileName_with_path, FileFormat:=lng_FileFormat)
 
         Text17.Text = strData_FileName_with_path
 
@@ -239,7 +239,7 @@ Partial Public Class frmClientData
 
         Excel_Sheet = Nothing
         Temp_Ws = Nothing
-        New_Excel_App_Object = Nothing
+        New_Excel_Workbook = Nothing
         Object1 = Nothing
 
         'At this point you should see a hidden worksheet and a renamed worksheet

@@ -13,7 +13,7 @@ Partial Public Class frmClientData
     ''' Builds a two-sheet workbook from the form fields and this PC's WMI and Excel details, then
     ''' asks where to save it. On a successful save the form is reset and the application exits.
     ''' </summary>
-    Private Sub SaveDataFileToolStripMenuItem_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveDataFileToolStripMenuItem.Click
+    Private Sub SaveDataFileToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveDataFileToolStripMenuItem.Click
         Dim sWorkbookName As String
         Dim sWorkbookSaveAsQuery As String
         Dim sFileFormatNum As Long
@@ -29,7 +29,7 @@ Partial Public Class frmClientData
         Const sAppFormTitle As String = "Creation of Application Form"
         Dim sOS As String
         Dim sOSserialNumber As String
-        Dim sOsNo As String
+        Dim sSystemUUID As String
         Dim sMotherBoard As String
         Dim sBios As String
         Dim sProcessorID As String
@@ -81,9 +81,9 @@ Partial Public Class frmClientData
         xlSheetData.Cells(3, 2).Value = sMotherBoard
 
         'Motherboard SerialNo - uuid
-        sOsNo = GetWmiDeviceSingleValue("Win32_ComputerSystemProduct", "UUID")
+        sSystemUUID = GetWmiDeviceSingleValue("Win32_ComputerSystemProduct", "UUID")
         xlSheetData.Cells(4, 1).Value = "Computer System Product UUID"
-        xlSheetData.Cells(4, 2).Value = sOsNo
+        xlSheetData.Cells(4, 2).Value = sSystemUUID
 
         'System Serial No/ID
         sOSserialNumber = GetWmiDeviceSingleValue("Win32_ComputerSystemProduct", "IdentifyingNumber")

@@ -90,12 +90,12 @@ Partial Public Class frmClientData
         SystemParametersInfo(SPI_SCREENSAVERRUNNING, True, oldValue, 0)
     End Sub
 
-    Private Function TwipsToPixels(ByVal intPixels As Integer) As Integer
+    Private Function TwipsToPixels(ByVal intTwips As Integer) As Integer
         Dim G As Graphics = Me.CreateGraphics()
         ' There are 1440 twips to an inch, so the value is scaled by DpiX/1440. At 96 DPI, 1440
         ' becomes 96 pixels and 720 becomes 48. Only the horizontal DPI is used, and CInt rounds
         ' to the nearest whole pixel.
-        TwipsToPixels = CInt(intPixels * G.DpiX / 1440)
+        TwipsToPixels = CInt(intTwips * G.DpiX / 1440)
         G.Dispose()
     End Function
 

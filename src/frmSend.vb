@@ -11,7 +11,7 @@ Public Class frmSend
         btnSend.Enabled = edtSubject.Text.Length > 0 AndAlso edtAttachment.Text.Length > 0
     End Sub
 
-    Private Sub Form1_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmSend_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         ' Setting edtSubject below raises TextChanged, which runs EnableButtons again with the
         ' filled subject.
         Call EnableButtons()
