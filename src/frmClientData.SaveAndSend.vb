@@ -15,7 +15,6 @@ Partial Public Class frmClientData
         Dim strData_FileName_with_path As String
         Dim strFile_Extension As String
         Dim lng_FileFormat As Long
-        Dim Object1 As Object
 
         Dim Excel_App_Object As Object
         Dim Operating_System_Name As String
@@ -240,7 +239,6 @@ Partial Public Class frmClientData
         Excel_Sheet = Nothing
         Temp_Ws = Nothing
         New_Excel_Workbook = Nothing
-        Object1 = Nothing
 
         'At this point you should see a hidden worksheet and a renamed worksheet
         Excel_App_Object.Quit()

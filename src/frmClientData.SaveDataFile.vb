@@ -18,14 +18,11 @@ Partial Public Class frmClientData
         Dim sWorkbookSaveAsQuery As String
         Dim sFileFormatNum As Long
         Dim sFileName As String
-        Dim xlApp
         Dim xlBook
         Dim xlSheet
         Dim xlSheetData
         Dim sExtension As String
-        Dim UserOS As String
         Dim lNumberOfTotalSheets As Integer
-        Dim vFormID As String
         Const sAppFormTitle As String = "Creation of Application Form"
         Dim sOS As String
         Dim sOSserialNumber As String
@@ -33,12 +30,8 @@ Partial Public Class frmClientData
         Dim sMotherBoard As String
         Dim sBios As String
         Dim sProcessorID As String
-        Dim sCPUID As String
         Dim sHDDserialNo As String
         Dim sVolSerOfC As String
-        Dim vValidateCountry As String
-        Dim iLeft As Integer
-        Dim iTop As Integer
 
         Dim xlExcel
         xlExcel = CreateObject("Excel.Application")
@@ -260,7 +253,6 @@ Partial Public Class frmClientData
             xlBook.Close()
             xlSheetData = Nothing
             xlBook = Nothing
-            xlApp = Nothing
             xlExcel.Quit()
             xlExcel = Nothing
             Me.Top = iTopToShowForm
@@ -277,7 +269,6 @@ Partial Public Class frmClientData
             xlSheetData = Nothing
             xlSheet = Nothing
             xlBook = Nothing
-            xlApp = Nothing
             xlExcel.Quit()
             xlExcel = Nothing
 
